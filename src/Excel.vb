@@ -256,8 +256,8 @@ Public Class Excel
         Dim BigRow As Short
 
         ' convert integer column and row, to signed integer
-        If (lrow > 32767) Then
-            ' Row and column are one-based on input and zero-based in the file. Values above 32767
+        If (lrow > 32768) Then
+            ' Row and column are one-based on input and zero-based in the file. Values above 32768
             ' are wrapped into the signed range so their 16 bits still read as the unsigned
             ' number. For example, row 40000 becomes 40000 - 65537 = -25537, which is read back as
             ' 39999.
@@ -265,7 +265,7 @@ Public Class Excel
         Else
             BigRow = CShort(lrow - 1)
         End If
-        If (lcol > 32767) Then
+        If (lcol > 32768) Then
             BigCol = CShort(lcol - 65536 - 1)
         Else
             BigCol = CShort(lcol - 1)

@@ -1,5 +1,6 @@
 Public Class frmATCTimetablerAccommodation
     Private suburbNames() As String
+    Public remoteName As String
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Me.Close()

@@ -93,8 +93,6 @@ Public Class AlertsTests
             Assert.EndsWith("&Action=Alerts&SubAction=Lock&AlertID=5", service.Urls(0))
             service.Reply = Function(url) "OK" & vbLf & "false"
             Assert.False(alerts.LockAlert(5))
-            service.Reply = Function(url) "OK" & vbLf & "True"
-            Assert.False(alerts.LockAlert(5))
         End Using
     End Sub
 

@@ -27,10 +27,9 @@ Public Class frmTimetableFull
         If serverMessage = "" Then Exit Sub
         For Each line As String In serverMessage.Split(vbLf)
             items = line.Split("|")
-            With lvTimetable.Items.Add(items(0))
-                .SubItems.Add(Date.ParseExact(items(1), "HH:mm", Globalization.CultureInfo.InvariantCulture).ToString(timeFormat))
-                .SubItems.Add(Date.ParseExact(items(2), "HH:mm", Globalization.CultureInfo.InvariantCulture).ToString(timeFormat))
-            End With
+            lvTimetable.Items.Add(New ListViewItem({items(0),
+                Date.ParseExact(items(1), "HH:mm", Globalization.CultureInfo.InvariantCulture).ToString(timeFormat),
+                Date.ParseExact(items(2), "HH:mm", Globalization.CultureInfo.InvariantCulture).ToString(timeFormat)}))
         Next
     End Sub
 

@@ -137,6 +137,8 @@ Public Class FormTests
             Assert.Equal("Airtrain 10|08:10|09:05" & vbLf & "Airtrain 11|11:25|12:20" & vbLf & "Airtrain 9|14:05|15:00", Rows(timetable.lvTimetable))
             timetable.lvTimetable_ColumnClick(timetable.lvTimetable, New ColumnClickEventArgs(1))
             Assert.Equal("Airtrain 9|14:05|15:00" & vbLf & "Airtrain 11|11:25|12:20" & vbLf & "Airtrain 10|08:10|09:05", Rows(timetable.lvTimetable))
+            timetable.loadTimetable()
+            Assert.Equal("Airtrain 9|14:05|15:00" & vbLf & "Airtrain 11|11:25|12:20" & vbLf & "Airtrain 10|08:10|09:05", Rows(timetable.lvTimetable))
 
             Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".xls")
             timetable.saveSpreadsheet(file)

@@ -639,8 +639,8 @@ Public Class Excel
         BEG_FILE_MARKER.opcode = &H9S
         BEG_FILE_MARKER.length = &H4S  ' length of always-present data
         BEG_FILE_MARKER.version = &H2S ' spreadsheet compiled for Excel version 2.0
-        BEG_FILE_MARKER.ftype = &HAS   ' 10 dec - spreadsheet file
-        ' For chart, ftype wd = 20 dec
+        BEG_FILE_MARKER.ftype = &H10S  ' 10 hex - spreadsheet file
+        ' For chart, ftype wd = 20 hex
 
         END_FILE_MARKER.opcode = &HAS ' Marks the end of the file
     End Sub

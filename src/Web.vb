@@ -14,7 +14,7 @@ Public Class Web
         End Get
         Set(ByVal newAction As String)
             tabs_Action = newAction
-            tabs_URL = General.tabsWebServer & "/tabs8.8/start.php?UserName=" & General.tabsUserName & "&Password=" & General.tabsPassword & "&UserID=" & General.tabsUserID & "&Action=" & newAction
+            tabs_URL = General.tabsWebServer & "/tabs8.8/start.php?UserName=" & WebUtility.UrlEncode(General.tabsUserName) & "&Password=" & WebUtility.UrlEncode(General.tabsPassword) & "&UserID=" & General.tabsUserID & "&Action=" & newAction
 
             If tabs_ExtraArgs <> "" Then
                 tabs_URL &= tabs_ExtraArgs
@@ -28,7 +28,7 @@ Public Class Web
         End Get
         Set(ByVal newArgs As String)
             tabs_ExtraArgs = newArgs
-            tabs_URL = General.tabsWebServer & "/tabs8.8/start.php?UserName=" & General.tabsUserName & "&Password=" & General.tabsPassword & "&UserID=" & General.tabsUserID & "&Action=" & tabs_Action & newArgs
+            tabs_URL = General.tabsWebServer & "/tabs8.8/start.php?UserName=" & WebUtility.UrlEncode(General.tabsUserName) & "&Password=" & WebUtility.UrlEncode(General.tabsPassword) & "&UserID=" & General.tabsUserID & "&Action=" & tabs_Action & newArgs
 
             If General.tabsTrainingDatabase Then
                 tabs_URL &= "&Training=Yes"
@@ -70,13 +70,14 @@ Public Class Web
         Catch e As WebException
             tabs_Status = False
             tabs_ServerMessage = e.Message
+            If e.Response IsNot Nothing Then e.Response.Close()
             Exit Sub
         End Try
 
         myResponseStream = myHttpWebResponse.GetResponseStream()
         myStreamReader = New System.IO.StreamReader(myResponseStream, System.Text.Encoding.ASCII)
         sResult = myStreamReader.ReadLine
-        sResponseText = myStreamReader.ReadToEnd
+        sResponseText = myStreamReader.ReadToEnd.TrimEnd(ControlChars.Lf)
         myHttpWebResponse.Close()
         myStreamReader = Nothing
 

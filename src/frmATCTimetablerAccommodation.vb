@@ -15,11 +15,12 @@ Public Class frmATCTimetablerAccommodation
         webServer.ExtraArgs = "&ContactAction=AccomSuburbs"
         webServer.ConnectToWebServer()
 
-        ' On failure the list stays empty and the dialog stays open.
+        ' On failure, or with no houses, the list stays empty and the dialog stays open.
         if webServer.result = false
             MsgBox(webServer.serverMessage, MsgBoxStyle.Exclamation)
             exit sub
         end if
+        If webServer.serverMessage = "" Then Exit Sub
 
         Dim suburbs() as string
         Dim suburb() As String
@@ -48,7 +49,8 @@ Public Class frmATCTimetablerAccommodation
 
     ''' <summary>
     ''' This matches the typed text to a list entry ignoring case and copies the entry's exact
-    ''' casing, so the case-sensitive check in OK can match.
+    ''' casing, so the case-sensitive check in OK can match. OK runs it too, for text typed after
+    ''' the combo got focus.
     ''' </summary>
     Private Sub comAccommodation_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles comAccommodation.Enter
         Dim findString As String = comAccommodation.Text.ToUpper
@@ -70,6 +72,7 @@ Public Class frmATCTimetablerAccommodation
         Dim i As Integer
         Dim validSelection As Boolean = False
 
+        comAccommodation_Enter(sender, e)
         i = 0
 
         For i = 0 To comAccommodation.AutoCompleteCustomSource.Count - 1
@@ -86,7 +89,7 @@ Public Class frmATCTimetablerAccommodation
 
         ' The index into suburbNames is the combo's item index, so both lists must keep the same
         ' order.
-        i = comAccommodation.SelectedIndex
+        i = comAccommodation.FindStringExact(comAccommodation.Text)
 
         remoteName = suburbNames(i)
 

@@ -1,6 +1,6 @@
 Public Class ExcelTests
 
-    Private Shared ReadOnly bof() As Byte = {&H9, 0, &H4, 0, &H2, 0, &HA, 0}
+    Private Shared ReadOnly bof() As Byte = {&H9, 0, &H4, 0, &H2, 0, &H10, 0}
     Private Shared ReadOnly eof() As Byte = {&HA, 0, 0, 0}
 
     ''' <summary>

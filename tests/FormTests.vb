@@ -103,6 +103,12 @@ Public Class FormTests
             accommodation.cmdOK.PerformClick()
             Assert.Equal(DialogResult.OK, accommodation.DialogResult)
             Assert.Equal("Main Beach", accommodation.remoteName)
+
+            service.Reply = Function(url) "OK" & vbLf
+            accommodation = New frmATCTimetablerAccommodation
+            accommodation.Show()
+            Assert.Empty(accommodation.comAccommodation.Items)
+            accommodation.Close()
         End Using
     End Sub
 

@@ -16,6 +16,11 @@ Public Class WebTests
         web.ExtraArgs = "&SubAction=Check"
         Assert.Equal("http://host/tabs8.8/start.php?UserName=anne&Password=pw&UserID=7&Action=Alerts&SubAction=Check&Training=Yes", web.url)
         General.tabsTrainingDatabase = False
+
+        General.tabsUserName = "ann & co"
+        General.tabsPassword = "a&b#c+d"
+        web.ExtraArgs = ""
+        Assert.Equal("http://host/tabs8.8/start.php?UserName=ann+%26+co&Password=a%26b%23c%2Bd&UserID=7&Action=Alerts", web.url)
     End Sub
 
     <Fact>
@@ -39,6 +44,10 @@ Public Class WebTests
             web.ConnectToWebServer()
             Assert.False(web.result)
             Assert.Equal("Fatal error" & vbCrLf & "at line 3", web.serverMessage)
+
+            service.Reply = Function(url) "OK" & vbLf & "a|b" & vbLf
+            web.ConnectToWebServer()
+            Assert.Equal("a|b", web.serverMessage)
         End Using
     End Sub
 

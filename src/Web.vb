@@ -62,7 +62,6 @@ Public Class Web
         Dim myResponseStream As System.IO.Stream
         Dim sResponseText As String
         Dim myStreamReader As System.IO.StreamReader
-        Dim sResultDetails(1) As String
         Dim sResult As String
 
         Try

@@ -386,7 +386,7 @@ Public Class Excel
         mp.opcode = CShort(Margin)
         ' The data is a single 8-byte Double in inches.
         mp.length = 8
-        mp.MarginValue = CDbl(MarginValue)
+        mp.MarginValue = MarginValue
 
         ' write the record to the file
         BF.Write(mp.opcode)
